@@ -1,0 +1,112 @@
+Imports Westwind.Utilities
+Imports Westwind.Utilities.Configuration
+Imports System.IO
+
+''' <summary>
+''' Holds the reader preferences and maps them to the Preferences section of an INI file. Each
+''' property starts at its Default constant and takes the file's value when one is stored.
+''' </summary>
+Public NotInheritable Class ReaderSettings
+    Inherits AppConfiguration
+
+    Private Const _sectionName As String = "CabineTRACKWedge"
+    Private ReadOnly DefaultBounds As Rectangle = Rectangle.Empty
+    Private ReadOnly DefaultWindowState As System.Windows.Forms.FormWindowState = FormWindowState.Normal
+
+    Private Const DefaultVerboseLoggingEnabled As Boolean = False
+    Private Const DefaultInstalledResourceCode As String = "please"
+    Private Const DefaultInstalledResourceCode2 As String = "thankyou"
+    Private Const DefaultInstalledResourceCode3 As String = "bypass"
+    Private Const DefaultAutoStartProgram As Boolean = False
+    Private Const DefaultAntenna As Byte = 1
+    Private Const DefaultUseAntenna1 As Boolean = True
+    Private Const DefaultUseAntenna2 As Boolean = False
+    Private Const DefaultTxPower_dBm As Double = 21
+    Private Const DefaultRxSens_dBm As Integer = 0
+    Private Const DefaultTagTimeout_sec As Integer = 15
+    Private Const DefaultUseMultiAntenna As Boolean = False
+    Private Const DefaultLicenseKey As String = ""
+
+    Public Sub New()
+        InitializeDefaults()
+    End Sub
+
+    ''' <summary>
+    ''' Assigning from the constants keeps every default in one place, so a value read from the file
+    ''' replaces the constant's value.
+    ''' </summary>
+    Public Sub InitializeDefaults()
+        'NOTE: Do **NOT** set default property values here
+        '      Set them with the const values (that may be overwritten by config file)
+        VerboseLoggingEnabled = DefaultVerboseLoggingEnabled
+        Bounds = DefaultBounds
+        WindowState = DefaultWindowState
+        InstalledResourceCode = DefaultInstalledResourceCode
+        InstalledResourceCode2 = DefaultInstalledResourceCode2
+        InstalledResourceCode3 = DefaultInstalledResourceCode3
+        AutoStartProgram = DefaultAutoStartProgram
+        Antenna = DefaultAntenna
+        UseAntenna1 = DefaultUseAntenna1
+        UseAntenna2 = DefaultUseAntenna2
+        TxPower_dBm = DefaultTxPower_dBm
+        RxSens_dBm = DefaultRxSens_dBm
+        TagTimeout_sec = DefaultTagTimeout_sec
+        UseMultiAntenna = DefaultUseMultiAntenna
+        LicenseKey = DefaultLicenseKey
+    End Sub
+
+    Public Property Bounds As Rectangle
+
+    Public Property WindowState As System.Windows.Forms.FormWindowState
+
+    Public Property VerboseLoggingEnabled As Boolean
+
+    Public Property InstalledResourceCode As String
+
+    Public Property InstalledResourceCode2 As String
+
+    Public Property InstalledResourceCode3 As String
+
+    Public Property AutoStartProgram As Boolean
+
+    Public Property Antenna As Byte
+
+    Public Property UseAntenna1 As Boolean
+
+    Public Property UseAntenna2 As Boolean
+
+    Public Property TxPower_dBm As Double
+
+    Public Property RxSens_dBm As Integer
+
+    Public Property TagTimeout_sec As Integer
+
+    Public Property UseMultiAntenna As Boolean
+
+    Public Property LicenseKey As String
+
+    ''' <summary>
+    ''' Called when the settings are initialized without a provider, as the holder does.
+    ''' </summary>
+    Protected Overrides Function OnCreateDefaultProvider(sectionName As String, configData As Object) As IConfigurationProvider
+        Dim imSure = New ConfigurationFileConfigurationProvider(Of ReaderSettings)
+
+        ' The folder is made before the provider is used, so the INI file can be written into it
+        ' on first run.
+        If Not Directory.Exists(ResolveConfigDirectory()) Then
+            Dim imAmazed = Directory.CreateDirectory(ResolveConfigDirectory())
+        End If
+
+        ' The file, format and section are set after Initialize, so they are the ones in force.
+        imSure.Initialize(sectionName)
+        With imSure
+            .ConfigurationFile = Path.Combine(ResolveConfigDirectory(), ConfigurationFileName)
+            .Provider = "Ini"
+            ' All properties are written as keys under [Preferences].
+            .IniConfigurationSection = "Preferences"
+        End With
+
+        Return imSure
+
+    End Function
+End Class
