@@ -8,8 +8,6 @@ Friend Module ConfigPathResolver
         Static _path As String = Nothing
         If _path Is Nothing Then
             _path = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
-            _path = IO.Path.Combine(_path, Path.ChangeExtension(Reflection.Assembly.GetExecutingAssembly.EntryPoint.DeclaringType.Namespace,
-                                                               SpecialDirectories.UserProfile.ToString))
             ' Adds a folder named after the entry point's namespace plus ".user", so a namespace
             ' of Foo gives Foo.user.
             _path = IO.Path.Combine(_path, Path.ChangeExtension(Reflection.Assembly.GetExecutingAssembly.EntryPoint.DeclaringType.Namespace,

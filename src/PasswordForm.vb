@@ -19,16 +19,16 @@ Public NotInheritable Class PasswordForm
         End Get
     End Property
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        _password = PasswordTextReader.cf54ef16e6b3b7f352c2a1b83ef85a4c5(Marker060.cf54ef16e6b3b7f352c2a1b83ef85a4c5(Me))
-        StaticHolder145.cbd67f22f2849bcb91c2b70f9dc84d19b(Me, CType(ResourceBlob.ReadInt32(276), DialogResult))
-        StaticHolder044.cbd67f22f2849bcb91c2b70f9dc84d19b(Me)
+        _password = txtPassword.Text
+        Me.DialogResult = CType(ResourceBlob.ReadInt32(276), DialogResult)
+        Me.Close()
     End Sub
 
     ''' <summary>
     ''' Leaves the password unset, so Password still returns Nothing.
     ''' </summary>
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        StaticHolder044.cbd67f22f2849bcb91c2b70f9dc84d19b(Me)
+        Me.Close()
     End Sub
 
 End Class

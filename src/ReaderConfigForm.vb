@@ -71,7 +71,7 @@ Partial Class ReaderConfigForm
         Try
             ' Handlers are detached only after the stop request and the pause, so events
             ' raised while the worker stops still reach this form.
-            TagReader.WorkerBase.StopWorkers(ResourceBlob.ReadInt32(428), New TagReader.WorkerBase() {_reader})
+            WorkerBase.StopWorkers(ResourceBlob.ReadInt32(428), New WorkerBase() {_reader})
             Threading.Thread.Sleep(ResourceBlob.ReadInt32(440))
             RemoveHandler _reader.ConnectionChanged, AddressOf Reader_ConnectionChanged
             RemoveHandler _reader.StatusChanged, AddressOf Reader_StatusChanged
@@ -240,7 +240,7 @@ Partial Class ReaderConfigForm
             Dim saved As Boolean = ReaderSettingsHolder.Instance.Save()
             ' The expiry is updated on the existing cache, so tags already seen keep their
             ' counts. It is scaled from the timeout in the same way as in OnLoad.
-            _tagCache.ExpiryMilliseconds = ReaderSettingsHolder.Instance.TagTimeout * ResourceBlob.ReadInt32(648)
+            _tagCache.TagTimeout_ms = ReaderSettingsHolder.Instance.TagTimeout * ResourceBlob.ReadInt32(648)
             _reader.ReadPower = ReaderSettingsHolder.Instance.RfidPower
             Panel1.Enabled = ResourceBlob.ReadInt32(652) <> 0
             StartReader()
@@ -300,7 +300,7 @@ Partial Class ReaderConfigForm
     Private Sub Reader_StatusChanged(sender As TagReader, status As TagReader.ReaderStatus)
     End Sub
 
-    Private Sub Reader_TagsRead(sender As TagReader, tags As List(Of TagReadData))
+    Private Sub Reader_TagsRead(sender As TagReader, tags As List(Of RfidTag))
         ' Tags are processed only on the UI thread, because ProcessTags touches the list box
         ' and SendKeys.
         If Me.InvokeRequired Then
@@ -335,11 +335,11 @@ Partial Class ReaderConfigForm
         End Try
     End Sub
 
-    Private Sub ProcessTags(tags As List(Of TagReadData))
+    Private Sub ProcessTags(tags As List(Of RfidTag))
         Try
             ' Every tag in one batch is handled inside a single Try, so an exception on one
             ' tag skips the rest of that batch.
-            For Each tagData As TagReadData In tags
+            For Each tagData As RfidTag In tags
                 ' A sensitivity of zero turns the signal filter off. Otherwise, with a
                 ' threshold of -60, a tag read at -70 is dropped and one at -55 is kept.
                 If ReaderSettingsHolder.Instance.RxSensitivity <> 0 Then
@@ -347,7 +347,7 @@ Partial Class ReaderConfigForm
                         Continue For
                     End If
                 End If
-                Dim readerInfo As ReaderInfo = TryCast(tagData.Reader, ReaderInfo)
+                Dim readerInfo As ReaderInformation = TryCast(tagData.Reader, ReaderInformation)
                 Dim keystrokes As String = Nothing
                 Dim listEntry As String = Nothing
                 ' Touch reports how often this EPC has been seen within the cache expiry

@@ -10,6 +10,7 @@ Public NotInheritable Class ReaderSettings
     Inherits AppConfiguration
 
     Private Const _sectionName As String = "CabineTRACKWedge"
+    Private Const ConfigurationFileName As String = _sectionName & ".ini"
     Private ReadOnly DefaultBounds As Rectangle = Rectangle.Empty
     Private ReadOnly DefaultWindowState As System.Windows.Forms.FormWindowState = FormWindowState.Normal
 
@@ -38,48 +39,48 @@ Public NotInheritable Class ReaderSettings
     Public Sub InitializeDefaults()
         'NOTE: Do **NOT** set default property values here
         '      Set them with the const values (that may be overwritten by config file)
-        VerboseLoggingEnabled = DefaultVerboseLoggingEnabled
-        Bounds = DefaultBounds
+        DebugLogging = DefaultVerboseLoggingEnabled
+        WindowBounds = DefaultBounds
         WindowState = DefaultWindowState
-        InstalledResourceCode = DefaultInstalledResourceCode
+        Password = DefaultInstalledResourceCode
         InstalledResourceCode2 = DefaultInstalledResourceCode2
         InstalledResourceCode3 = DefaultInstalledResourceCode3
-        AutoStartProgram = DefaultAutoStartProgram
+        StartAtLogin = DefaultAutoStartProgram
         Antenna = DefaultAntenna
-        UseAntenna1 = DefaultUseAntenna1
-        UseAntenna2 = DefaultUseAntenna2
-        TxPower_dBm = DefaultTxPower_dBm
-        RxSens_dBm = DefaultRxSens_dBm
-        TagTimeout_sec = DefaultTagTimeout_sec
+        UseAnt1 = DefaultUseAntenna1
+        UseAnt2 = DefaultUseAntenna2
+        RfidPower = DefaultTxPower_dBm
+        RxSensitivity = DefaultRxSens_dBm
+        TagTimeout = DefaultTagTimeout_sec
         UseMultiAntenna = DefaultUseMultiAntenna
         LicenseKey = DefaultLicenseKey
     End Sub
 
-    Public Property Bounds As Rectangle
+    Public Property WindowBounds As Rectangle
 
     Public Property WindowState As System.Windows.Forms.FormWindowState
 
-    Public Property VerboseLoggingEnabled As Boolean
+    Public Property DebugLogging As Boolean
 
-    Public Property InstalledResourceCode As String
+    Public Property Password As String
 
     Public Property InstalledResourceCode2 As String
 
     Public Property InstalledResourceCode3 As String
 
-    Public Property AutoStartProgram As Boolean
+    Public Property StartAtLogin As Boolean
 
     Public Property Antenna As Byte
 
-    Public Property UseAntenna1 As Boolean
+    Public Property UseAnt1 As Boolean
 
-    Public Property UseAntenna2 As Boolean
+    Public Property UseAnt2 As Boolean
 
-    Public Property TxPower_dBm As Double
+    Public Property RfidPower As Double
 
-    Public Property RxSens_dBm As Integer
+    Public Property RxSensitivity As Integer
 
-    Public Property TagTimeout_sec As Integer
+    Public Property TagTimeout As Integer
 
     Public Property UseMultiAntenna As Boolean
 

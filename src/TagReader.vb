@@ -261,7 +261,7 @@ Public NotInheritable Class TagReader
                 Dim message As String = BlobStrings.ReadString(4009)
                 Dim logArgs(ResourceBlob.ReadInt32(1672) - 1) As Object
                 logArgs(ResourceBlob.ReadInt32(1676)) = ex.ToString()
-                AppLog.Write(CType(level, LogLevel), message, logArgs)
+                Logger.Log(CType(level, LogLevel), message, logArgs)
             End Try
         Loop Until done
         Disconnect()
@@ -322,7 +322,7 @@ Public NotInheritable Class TagReader
             ' The local key table is checked first. ReaderSettingsHolder's stored code is used
             ' only when no row matches the machine code.
             If Not LookupLicenseKey(_machineCode, _licenseData) Then
-                _licenseData = ReaderSettingsHolder.Instance.LicenseCode
+                _licenseData = ReaderSettingsHolder.Instance.LicenseKey
             End If
             _license.LicenseCode = _licenseData
             If _license.Status <> LicenseStatus.Valid Then
@@ -565,7 +565,7 @@ Public NotInheritable Class TagReader
             Dim message As String = BlobStrings.ReadString(4658)
             Dim logArgs(ResourceBlob.ReadInt32(1960) - 1) As Object
             logArgs(ResourceBlob.ReadInt32(1964)) = ex.ToString()
-            AppLog.Write(CType(level, LogLevel), message, logArgs)
+            Logger.Log(CType(level, LogLevel), message, logArgs)
             RaiseEvent StatusChanged(Me, CType(ResourceBlob.ReadInt32(1968), TagReader.ReaderStatus))
         End Try
 
@@ -641,7 +641,7 @@ Public NotInheritable Class TagReader
             Dim message As String = BlobStrings.ReadString(5047)
             Dim logArgs(ResourceBlob.ReadInt32(2044) - 1) As Object
             logArgs(ResourceBlob.ReadInt32(2048)) = ex.ToString()
-            AppLog.Write(CType(level, LogLevel), message, logArgs)
+            Logger.Log(CType(level, LogLevel), message, logArgs)
             found = ResourceBlob.ReadInt32(2052) <> 0
         End Try
         Return found
