@@ -453,6 +453,17 @@ Partial Class ReaderConfigForm
     End Function
 
     ''' <summary>
+    ''' Writes the shortcut to this program into the startup folder through the Windows shell.
+    ''' </summary>
+    Public Shared Sub InstallStartupShortcut()
+        Dim shell As Object = CreateObject("WScript.Shell")
+        Dim shortcut As Object = shell.CreateShortcut(_shortcutPath)
+        shortcut.TargetPath = Application.ExecutablePath
+        shortcut.WorkingDirectory = Application.StartupPath
+        shortcut.Save()
+    End Sub
+
+    ''' <summary>
     ''' This deletes the shortcut file if it exists and does nothing otherwise.
     ''' </summary>
     Public Shared Sub CreateStartupShortcut()

@@ -43,6 +43,16 @@ Public NotInheritable Class TagReader
 
 #End Region
 
+    ''' <summary>
+    ''' The reader exists from the start, so ReadPower can be clamped to its range before the first
+    ''' connect. A connect tries the reader's two antenna ports, Ant1 then Ant2.
+    ''' </summary>
+    Public Sub New()
+        _reader = New RfidReader()
+        _runEvent = New ManualResetEvent(False)
+        _antennaPorts = New List(Of Integer) From {1, 2}
+    End Sub
+
 #Region "Events"
 
     Public Event LicenseValidated As LicenseValidatedHandler
