@@ -1,0 +1,15 @@
+Public Class PageCacheTests
+
+    <Fact>
+    Public Sub Touch_CountsANewKeyARepeatAnIdleKeyAndADroppedKey()
+        Dim cache As New PageCache(100)
+        Assert.Equal(574, cache.Touch("E2003412"))
+        Assert.Equal(906, cache.Touch("E2003412"))
+        Thread.Sleep(300)
+        Assert.Equal(1031, cache.Touch("E2003412"))
+        ' The cleanup tick at 2000 ms drops the entry, idle again by then.
+        Thread.Sleep(2400)
+        Assert.Equal(574, cache.Touch("E2003412"))
+    End Sub
+
+End Class
