@@ -56,6 +56,7 @@ Public NotInheritable Class PageCache
                     Me.entries(key).Refresh()
                 Else
                     result = 906
+                    Me.entries(key).Refresh()
                 End If
                 Return result
             End If

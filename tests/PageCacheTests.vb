@@ -10,6 +10,14 @@ Public Class PageCacheTests
         ' The cleanup tick at 2000 ms drops the entry, idle again by then.
         Thread.Sleep(2400)
         Assert.Equal(574, cache.Touch("E2003412"))
+
+        ' A key touched again within the timeout stays in use from that touch on.
+        Dim busy As New PageCache(1000)
+        busy.Touch("E2003413")
+        Thread.Sleep(600)
+        Assert.Equal(906, busy.Touch("E2003413"))
+        Thread.Sleep(600)
+        Assert.Equal(906, busy.Touch("E2003413"))
     End Sub
 
 End Class
