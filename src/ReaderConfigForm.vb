@@ -273,21 +273,21 @@ Partial Class ReaderConfigForm
                         ReaderSettingsHolder.Instance.Save()
                     End If
                     UpdateAntennas()
-                End If
-                ' The power range is rebuilt from the connected reader's own limits, replacing
-                ' the range registered in OnLoad.
-                _validator.RemoveControl(txtRFIDPower)
-                _validator.AddDoubleControl(txtRFIDPower, ReaderSettingsHolder.Instance.RfidPower, _reader.MinReadPower, _reader.MaxReadPower, ResourceBlob.ReadInt32(708), ResourceBlob.ReadInt32(712) <> 0, ResourceBlob.ReadInt32(716) <> 0)
-                ' A stored power above what this reader supports is lowered to its maximum and
-                ' saved. The text box is updated so that it shows the value actually used.
-                If ReaderSettingsHolder.Instance.RfidPower > _reader.MaxReadPower Then
-                    ReaderSettingsHolder.Instance.RfidPower = _reader.MaxReadPower
-                    Dim saved As Boolean = ReaderSettingsHolder.Instance.Save()
-                    txtRFIDPower.Text = CStr(ReaderSettingsHolder.Instance.RfidPower)
-                End If
-                If _reader.MaxReadPower > ResourceBlob.ReadDouble(720) Then
-                    If cbUseAnt1.Checked And cbUseAnt2.Checked Then
-                        _reader.IsReading = ResourceBlob.ReadInt32(728) <> 0
+                    ' The power range is rebuilt from the connected reader's own limits, replacing
+                    ' the range registered in OnLoad.
+                    _validator.RemoveControl(txtRFIDPower)
+                    _validator.AddDoubleControl(txtRFIDPower, ReaderSettingsHolder.Instance.RfidPower, _reader.MinReadPower, _reader.MaxReadPower, ResourceBlob.ReadInt32(708), ResourceBlob.ReadInt32(712) <> 0, ResourceBlob.ReadInt32(716) <> 0)
+                    ' A stored power above what this reader supports is lowered to its maximum and
+                    ' saved. The text box is updated so that it shows the value actually used.
+                    If ReaderSettingsHolder.Instance.RfidPower > _reader.MaxReadPower Then
+                        ReaderSettingsHolder.Instance.RfidPower = _reader.MaxReadPower
+                        Dim saved As Boolean = ReaderSettingsHolder.Instance.Save()
+                        txtRFIDPower.Text = CStr(ReaderSettingsHolder.Instance.RfidPower)
+                    End If
+                    If _reader.MaxReadPower > ResourceBlob.ReadDouble(720) Then
+                        If cbUseAnt1.Checked And cbUseAnt2.Checked Then
+                            _reader.IsReading = ResourceBlob.ReadInt32(728) <> 0
+                        End If
                     End If
                 End If
                 UpdateStatusLabel(tsslReaderStatus, BlobStrings.ReadString(1676), isConnected)
