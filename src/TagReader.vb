@@ -296,9 +296,10 @@ Public NotInheritable Class TagReader
     Private Sub TryConnect()
         Dim message As String = Nothing
         SetStatus(CType(ResourceBlob.ReadInt32(1684), TagReader.ReaderStatus))
-        ' ConnectToReader is reached only after FindDevice succeeds. When no USB device is
-        ' found, this pass sleeps and the loop tries again.
-        If Not FindDevice(_readerModel, message) Then
+        ' With a ConnectionUri set, ConnectToReader connects to it directly. Otherwise it is
+        ' reached only after FindDevice succeeds. When no USB device is found, this pass sleeps
+        ' and the loop tries again.
+        If String.IsNullOrEmpty(_connectionUri) AndAlso Not FindDevice(_readerModel, message) Then
             Thread.Sleep(ResourceBlob.ReadInt32(1688))
             Return
         End If
@@ -483,8 +484,8 @@ Public NotInheritable Class TagReader
 
     ''' <summary>
     ''' Only one fixed device index is queried, so with several USB adapters attached just that
-    ''' one is used. Its serial number is written into model, and ConnectToReader then prefers
-    ''' it over the URI.
+    ''' one is used. Its serial number is written into model, which ConnectToReader then
+    ''' connects to.
     ''' </summary>
     Private Function FindDevice(ByRef model As String, ByRef message As String) As Boolean
         Dim found As Boolean = ResourceBlob.ReadInt32(1864) <> 0
