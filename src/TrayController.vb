@@ -74,13 +74,13 @@ Public NotInheritable Class TrayController
         End Get
         Set(ByVal value As Boolean)
             ' This runs only when the value changes. Turning it on hides a form that is already
-            ' minimized. Turning it off shows a form that is still visible.
+            ' minimized. Turning it off shows a form that is hidden in the tray.
             If value <> Me._minimizeToTray Then
                 Me._minimizeToTray = value
                 If Me._minimizeToTray Then
                     If Me.IsMinimized Then Me.HideToTray()
                 Else
-                    If Me.IsFormVisible Then Me.ShowForm()
+                    If Not Me.IsFormVisible Then Me.ShowForm()
                 End If
             End If
         End Set
