@@ -76,6 +76,7 @@ Partial Class ReaderConfigForm
             RemoveHandler _reader.ConnectionChanged, AddressOf Reader_ConnectionChanged
             RemoveHandler _reader.StatusChanged, AddressOf Reader_StatusChanged
             RemoveHandler _reader.TagsRead, AddressOf Reader_TagsRead
+            RemoveHandler _reader.LicenseValidated, AddressOf Reader_LicenseValidated
         Catch ex As Exception
             Logger.LogError(CType(ResourceBlob.ReadInt32(444), LogLevel), BlobStrings.ReadString(870), New Object() {Me.Name, ex.Message, BlobStrings.ReadString(768), ex.StackTrace})
         End Try
