@@ -15,7 +15,7 @@ Public NotInheritable Class ReaderSettings
     Private ReadOnly DefaultWindowState As System.Windows.Forms.FormWindowState = FormWindowState.Normal
 
     Private Const DefaultVerboseLoggingEnabled As Boolean = False
-    Private Const DefaultInstalledResourceCode As String = "please"
+    Private Const DefaultPassword As String = "please"
     Private Const DefaultInstalledResourceCode2 As String = "thankyou"
     Private Const DefaultInstalledResourceCode3 As String = "bypass"
     Private Const DefaultAutoStartProgram As Boolean = False
@@ -42,7 +42,7 @@ Public NotInheritable Class ReaderSettings
         DebugLogging = DefaultVerboseLoggingEnabled
         WindowBounds = DefaultBounds
         WindowState = DefaultWindowState
-        Password = DefaultInstalledResourceCode
+        Password = DefaultPassword
         InstalledResourceCode2 = DefaultInstalledResourceCode2
         InstalledResourceCode3 = DefaultInstalledResourceCode3
         StartAtLogin = DefaultAutoStartProgram
@@ -90,24 +90,24 @@ Public NotInheritable Class ReaderSettings
     ''' Called when the settings are initialized without a provider, as the holder does.
     ''' </summary>
     Protected Overrides Function OnCreateDefaultProvider(sectionName As String, configData As Object) As IConfigurationProvider
-        Dim imSure = New ConfigurationFileConfigurationProvider(Of ReaderSettings)
+        Dim provider = New ConfigurationFileConfigurationProvider(Of ReaderSettings)
 
         ' The folder is made before the provider is used, so the INI file can be written into it
         ' on first run.
         If Not Directory.Exists(ResolveConfigDirectory()) Then
-            Dim imAmazed = Directory.CreateDirectory(ResolveConfigDirectory())
+            Directory.CreateDirectory(ResolveConfigDirectory())
         End If
 
         ' The file, format and section are set after Initialize, so they are the ones in force.
-        imSure.Initialize(sectionName)
-        With imSure
+        provider.Initialize(sectionName)
+        With provider
             .ConfigurationFile = Path.Combine(ResolveConfigDirectory(), ConfigurationFileName)
             .Provider = "Ini"
             ' All properties are written as keys under [Preferences].
             .IniConfigurationSection = "Preferences"
         End With
 
-        Return imSure
+        Return provider
 
     End Function
 End Class
