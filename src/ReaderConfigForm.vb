@@ -442,7 +442,7 @@ Partial Class ReaderConfigForm
             If ReaderSettingsHolder.Instance.StartAtLogin Then
                 InstallStartupShortcut()
             Else
-                CreateStartupShortcut()
+                DeleteStartupShortcut()
             End If
         Catch ex As Exception
             Logger.LogError(CType(ResourceBlob.ReadInt32(996), LogLevel), BlobStrings.ReadString(2898), New Object() {Me.Name, ex.Message, BlobStrings.ReadString(768), ex.StackTrace})
@@ -467,7 +467,7 @@ Partial Class ReaderConfigForm
     ''' <summary>
     ''' This deletes the shortcut file if it exists and does nothing otherwise.
     ''' </summary>
-    Public Shared Sub CreateStartupShortcut()
+    Public Shared Sub DeleteStartupShortcut()
         If IsStartupShortcutPresent() Then
             IO.File.Delete(_shortcutPath)
         End If
