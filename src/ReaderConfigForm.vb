@@ -109,7 +109,7 @@ Partial Class ReaderConfigForm
             StopReader()
             ReaderSettingsHolder.Instance.WindowBounds = Me.Bounds
             ReaderSettingsHolder.Instance.WindowState = Me.WindowState
-            Dim saved As Boolean = ReaderSettingsHolder.Instance.Save()
+            ReaderSettingsHolder.Instance.Save()
             Return
         End If
         ' e.Cancel is set only on the cancelled path; the other path returns before reaching
@@ -129,7 +129,7 @@ Partial Class ReaderConfigForm
                 If passwordDialog.Password = ReaderSettingsHolder.Instance.Password Then
                     confirmed = ResourceBlob.ReadInt32(508) <> 0
                 Else
-                    Dim result As DialogResult = MessageBox.Show(BlobStrings.ReadString(969), BlobStrings.ReadString(1004), CType(ResourceBlob.ReadInt32(512), MessageBoxButtons), CType(ResourceBlob.ReadInt32(516), MessageBoxIcon))
+                    MessageBox.Show(BlobStrings.ReadString(969), BlobStrings.ReadString(1004), CType(ResourceBlob.ReadInt32(512), MessageBoxButtons), CType(ResourceBlob.ReadInt32(516), MessageBoxIcon))
                 End If
             Else
                 dialogCancelled = ResourceBlob.ReadInt32(520) <> 0
@@ -171,7 +171,7 @@ Partial Class ReaderConfigForm
                         Panel1.Enabled = ResourceBlob.ReadInt32(556) <> 0
                     Else
                         Panel1.Enabled = ResourceBlob.ReadInt32(560) <> 0
-                        Dim result As DialogResult = MessageBox.Show(BlobStrings.ReadString(969), BlobStrings.ReadString(1004), CType(ResourceBlob.ReadInt32(564), MessageBoxButtons), CType(ResourceBlob.ReadInt32(568), MessageBoxIcon))
+                        MessageBox.Show(BlobStrings.ReadString(969), BlobStrings.ReadString(1004), CType(ResourceBlob.ReadInt32(564), MessageBoxButtons), CType(ResourceBlob.ReadInt32(568), MessageBoxIcon))
                     End If
                 End If
             End Using
@@ -211,7 +211,7 @@ Partial Class ReaderConfigForm
     Private Sub btnSaveConfig_Click(sender As Object, e As EventArgs) Handles btnSaveConfig.Click
         Try
             If Not _validator.IsValid(txtRFIDPower) Then
-                Dim result As DialogResult = MessageBox.Show(BlobStrings.ReadString(1336))
+                MessageBox.Show(BlobStrings.ReadString(1336))
                 txtRFIDPower.Focus()
                 Return
             End If
@@ -228,7 +228,7 @@ Partial Class ReaderConfigForm
             ' When the antenna checkboxes match this combination, the user is told and the
             ' first antenna is set.
             If (If(cbUseAnt1.Checked, 1, 0) = ResourceBlob.ReadInt32(632)) And (If(cbUseAnt2.Checked, 1, 0) = ResourceBlob.ReadInt32(636)) Then
-                Dim answer As MsgBoxResult = MsgBox(BlobStrings.ReadString(1461), CType(ResourceBlob.ReadInt32(640), MsgBoxStyle), BlobStrings.ReadString(1534))
+                MsgBox(BlobStrings.ReadString(1461), CType(ResourceBlob.ReadInt32(640), MsgBoxStyle), BlobStrings.ReadString(1534))
                 cbUseAnt1.Checked = ResourceBlob.ReadInt32(644) <> 0
             End If
             ' These conversions depend on the validator checks above having passed. An invalid
@@ -238,7 +238,7 @@ Partial Class ReaderConfigForm
             ReaderSettingsHolder.Instance.TagTimeout = CInt(txtTagTimeout.Text)
             ReaderSettingsHolder.Instance.UseAnt1 = cbUseAnt1.Checked
             ReaderSettingsHolder.Instance.UseAnt2 = cbUseAnt2.Checked
-            Dim saved As Boolean = ReaderSettingsHolder.Instance.Save()
+            ReaderSettingsHolder.Instance.Save()
             ' The expiry is updated on the existing cache, so tags already seen keep their
             ' counts. It is scaled from the timeout in the same way as in OnLoad.
             _tagCache.TagTimeout_ms = ReaderSettingsHolder.Instance.TagTimeout * ResourceBlob.ReadInt32(648)
@@ -260,7 +260,7 @@ Partial Class ReaderConfigForm
             ' Reader events arrive on the reader's thread. BeginInvoke queues the same handler
             ' on the UI thread and returns without waiting.
             If Me.InvokeRequired Then
-                Dim asyncResult As IAsyncResult = Me.BeginInvoke(New TagReader.ConnectionChangedHandler(AddressOf Reader_ConnectionChanged), isConnected)
+                Me.BeginInvoke(New TagReader.ConnectionChangedHandler(AddressOf Reader_ConnectionChanged), isConnected)
             Else
                 If _reader.IsConnected Then
                     ' When the reader's maximum power is at or below this bound, the antenna
@@ -282,7 +282,7 @@ Partial Class ReaderConfigForm
                     ' saved. The text box is updated so that it shows the value actually used.
                     If ReaderSettingsHolder.Instance.RfidPower > _reader.MaxReadPower Then
                         ReaderSettingsHolder.Instance.RfidPower = _reader.MaxReadPower
-                        Dim saved As Boolean = ReaderSettingsHolder.Instance.Save()
+                        ReaderSettingsHolder.Instance.Save()
                         txtRFIDPower.Text = CStr(ReaderSettingsHolder.Instance.RfidPower)
                     End If
                     If _reader.MaxReadPower > ResourceBlob.ReadDouble(720) Then
@@ -305,7 +305,7 @@ Partial Class ReaderConfigForm
         ' Tags are processed only on the UI thread, because ProcessTags touches the list box
         ' and SendKeys.
         If Me.InvokeRequired Then
-            Dim asyncResult As IAsyncResult = Me.BeginInvoke(New TagReader.TagsReadHandler(AddressOf Reader_TagsRead), sender, tags)
+            Me.BeginInvoke(New TagReader.TagsReadHandler(AddressOf Reader_TagsRead), sender, tags)
             Return
         End If
         ProcessTags(tags)
@@ -436,7 +436,7 @@ Partial Class ReaderConfigForm
     Private Sub cbStartLogin_CheckedChanged(sender As Object, e As EventArgs) Handles cbStartLogin.CheckedChanged
         Try
             ReaderSettingsHolder.Instance.StartAtLogin = cbStartLogin.Checked
-            Dim saved As Boolean = ReaderSettingsHolder.Instance.Save()
+            ReaderSettingsHolder.Instance.Save()
             ' Checking the box installs the shortcut; unchecking it deletes any existing
             ' shortcut file.
             If ReaderSettingsHolder.Instance.StartAtLogin Then
