@@ -193,7 +193,7 @@ Public NotInheritable Class TrayController
             Me._form.Visible = (ResourceBlob.ReadInt32(2124) <> 0)
             Me._form.FormBorderStyle = CType(ResourceBlob.ReadInt32(2128), FormBorderStyle)
         End If
-        If Me._form.WindowState = CInt(ResourceBlob.ReadInt32(2132)) Then Me._form.WindowState = CType(ResourceBlob.ReadInt32(2136), FormWindowState)
+        If Me._form.WindowState = ResourceBlob.ReadInt32(2132) Then Me._form.WindowState = CType(ResourceBlob.ReadInt32(2136), FormWindowState)
         ' Whether the tray icon stays visible depends on StartMinimized.
         Me._notifyIcon.Visible = (If(Me._startMinimized, 1, 0) = ResourceBlob.ReadInt32(2140))
     End Sub
@@ -220,8 +220,7 @@ Public NotInheritable Class TrayController
 
     Private Sub Form_SizeChanged(sender As Object, e As EventArgs)
         If Me._minimizeToTray Then
-            Dim state As FormWindowState = Me._form.WindowState
-            If CInt(state) = ResourceBlob.ReadInt32(2168) Then
+            If CInt(Me._form.WindowState) = ResourceBlob.ReadInt32(2168) Then
                 ' The Visible checks make repeated SizeChanged events for the same state do
                 ' nothing once the switch has happened.
                 If Me._form.Visible Then Me.HideToTray()
