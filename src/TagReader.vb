@@ -431,7 +431,7 @@ Public NotInheritable Class TagReader
         If Not String.IsNullOrEmpty(model) Then
             For Each port As Integer In _antennaPorts
                 transport = New FtdiTransport(model, port, CType(ResourceBlob.ReadInt32(1784), FtdiDevice.DataBits), CType(ResourceBlob.ReadInt32(1788), FtdiDevice.StopBits), CType(ResourceBlob.ReadInt32(1792), FtdiDevice.Parity))
-                _reader.Connect(CType(transport, ReaderTransport))
+                _reader.Connect(transport)
                 If _reader.IsConnected Then
                     connectedPort = port
                     Exit For
