@@ -1,6 +1,5 @@
 Imports System.Reflection
 Imports System.IO
-Imports Microsoft.VisualBasic.FileIO
 
 Friend Module ConfigPathResolver
     Public Function ResolveConfigDirectory() As String
