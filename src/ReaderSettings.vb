@@ -9,8 +9,8 @@ Imports System.IO
 Public NotInheritable Class ReaderSettings
     Inherits AppConfiguration
 
-    Private Const _sectionName As String = "CabineTRACKWedge"
-    Private Const ConfigurationFileName As String = _sectionName & ".ini"
+    Private Const ApplicationName As String = "CabineTRACKWedge"
+    Private Const ConfigurationFileName As String = ApplicationName & ".ini"
     Private ReadOnly DefaultBounds As Rectangle = Rectangle.Empty
     Private ReadOnly DefaultWindowState As System.Windows.Forms.FormWindowState = FormWindowState.Normal
 
